@@ -19,8 +19,10 @@ Public Class frmMsg
         ClientSize = New Size(440, 200)
         lblText.Dock = DockStyle.Fill
         lblText.Padding = New Padding(12)
+        cmdOK.Size = New Size(96, 34)
         cmdOK.Text = "確定"
         cmdOK.DialogResult = DialogResult.OK
+        cmdCancel.Size = cmdOK.Size
         cmdCancel.Text = "取消"
         cmdCancel.DialogResult = DialogResult.Cancel
         loButtons.Dock = DockStyle.Bottom

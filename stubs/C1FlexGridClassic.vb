@@ -60,6 +60,7 @@ Namespace C1.Win.C1FlexGrid
             ''' <summary>The leading columns that can't be edited.</summary>
             Public Property FixedCols As Integer
             Public Property EditText As String
+            Private mStoreText As String
 
             Public Sub New()
                 AllowUserToAddRows = False
@@ -143,7 +144,7 @@ Namespace C1.Win.C1FlexGrid
                     If value < 1 Then
                         CurrentCell = Nothing
                     Else
-                        CurrentCell = MyBase.Rows(value - 1).Cells(Columns.GetFirstColumn(DataGridViewElementStates.Visible).Index)
+                        CurrentCell = MyBase.Rows(value - 1).Cells(Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.Visible).Index)
                     End If
                 End Set
             End Property
@@ -205,14 +206,22 @@ Namespace C1.Win.C1FlexGrid
                 MyBase.OnCellBeginEdit(e)
             End Sub
 
-            ' The typed text reaches the cell here, so ValidateEdit decides what is stored.
-            Protected Overrides Sub OnCellParsing(ByVal e As DataGridViewCellParsingEventArgs)
-                Dim loArgs As New ValidateEditEventArgs(e.RowIndex + 1, e.ColumnIndex)
-                EditText = e.Value & ""
-                RaiseEvent ValidateEdit(Me, loArgs)
-                e.Value = If(loArgs.Cancel, MyBase.Rows(e.RowIndex).Cells(e.ColumnIndex).Value, EditText)
-                e.ParsingApplied = True
-                MyBase.OnCellParsing(e)
+            ' Runs while the cell still holds its old value. What ValidateEdit leaves is stored when
+            ' the edit ends.
+            Protected Overrides Sub OnCellValidating(ByVal e As DataGridViewCellValidatingEventArgs)
+                If IsCurrentCellInEditMode Then
+                    Dim loArgs As New ValidateEditEventArgs(e.RowIndex + 1, e.ColumnIndex)
+                    EditText = e.FormattedValue & ""
+                    RaiseEvent ValidateEdit(Me, loArgs)
+                    mStoreText = If(loArgs.Cancel, Item(loArgs.Row, loArgs.Col), EditText)
+                End If
+                MyBase.OnCellValidating(e)
+            End Sub
+
+            Protected Overrides Sub OnCellEndEdit(ByVal e As DataGridViewCellEventArgs)
+                If mStoreText IsNot Nothing Then MyBase.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = mStoreText
+                mStoreText = Nothing
+                MyBase.OnCellEndEdit(e)
             End Sub
         End Class
     End Namespace
