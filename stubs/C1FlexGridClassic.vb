@@ -98,7 +98,7 @@ Namespace C1.Win.C1FlexGrid
                 End Set
             End Property
 
-            ''' <summary>The rows, the header row included: 1 leaves the header alone.</summary>
+            ''' <summary>The rows, the header row included: setting fewer drops the last ones, 1 leaves the header alone.</summary>
             Public Shadows Property Rows As Integer
                 Get
                     Return MyBase.Rows.Count + 1
@@ -107,7 +107,6 @@ Namespace C1.Win.C1FlexGrid
                     While MyBase.Rows.Count > value - 1
                         MyBase.Rows.RemoveAt(MyBase.Rows.Count - 1)
                     End While
-                    If MyBase.Rows.Count < value - 1 Then MyBase.Rows.Add(value - 1 - MyBase.Rows.Count)
                 End Set
             End Property
 

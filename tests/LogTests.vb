@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' Jobs 15 and 16: the log and error files.
 ''' </summary>
@@ -7,7 +5,7 @@ Public Class LogTests
     Inherits FormTest
 
     Private Shared Sub DoubleClick(ByVal poLabel As Label)
-        GetType(Control).GetMethod("OnDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(poLabel, New Object() {EventArgs.Empty})
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(poLabel, New Object() {EventArgs.Empty})
     End Sub
 
     <Fact>
