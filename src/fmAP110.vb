@@ -7,7 +7,8 @@ Public Class fmAP110
         Dim loRS As FitsRS
         Dim lsID As String
 
-        ' The sizer is off while the grids load and is turned back on at the end of a normal run.
+        ' The sizer is off while the grids load and is turned back on at Exit_Sub, on both the
+        ' normal and the error path.
         Me.C1SizerLight1.Enabled = False
         Me.Cursor = Cursors.WaitCursor
         ' DoEvents lets the wait cursor show before the database reads start.
@@ -106,12 +107,11 @@ Public Class fmAP110
             End If
         Next
 
+Exit_Sub:
+        On Error Resume Next
         Me.Cursor = Cursors.Default
         DoEvents()
         Me.C1SizerLight1.Enabled = True
-
-Exit_Sub:
-        On Error Resume Next
         Exit Sub
 Error_Renamed:
         Call ErrorProc("initForm")
@@ -684,7 +684,7 @@ Error_Renamed:
     Private Sub fgMat_ValidateEdit(sender As Object, e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles fgMat.ValidateEdit
         On Error GoTo Error_Renamed
 
-        Dim liCol, liRow As Integer
+        Dim liCol, liRow, liIdx As Integer
         Dim lsValue As String
         Dim lsMsg As String = ""
         Dim lsPath As String = ""
@@ -718,7 +718,8 @@ Error_Renamed:
 
                 ' Material names must be unique across all of MatList, because the conversion tab
                 ' finds units by MatName. An unchanged name returns early above, so a row is never
-                ' reported as a duplicate of itself.
+                ' reported as a duplicate of itself. A rename moves the conversion rows that name
+                ' the material, in the database and in fgBOMC, to the new name too.
                 lsSQL = "Select rno from matlist where matname = " & QuotStr(lsValue, False)
                 loRS = goFC.Execute(lsSQL, 0)
                 If loRS.EOF = False Then
@@ -730,6 +731,12 @@ Error_Renamed:
                     lsSQL = lsSQL & " , updDate  =  " & goFC.GetDateString
                     lsSQL = lsSQL & " where rno = " & lsId
                     Call goFC.Execute(lsSQL, 0)
+                    Call goFC.Execute("update xxCode set Dscp = @p0 where upper(CodeType) = 'BOMC' and Dscp = @p1", 0, lsValue, lsName)
+                    Call goFC.Execute("update xxCode set Code = @p0 where upper(CodeType) = 'BOMC' and Code = @p1", 0, lsValue, lsName)
+                    For liIdx = 1 To fgBOMC.Rows - 1
+                        If fgBOMC.Item(liIdx, 1) = lsName Then fgBOMC.Item(liIdx, 1) = lsValue
+                        If fgBOMC.Item(liIdx, 5) = lsName Then fgBOMC.Item(liIdx, 5) = lsValue
+                    Next
                 End If
             Case 3
                 lsSQL = " update matlist set matunit = " & QuotStr(lsValue, False)

@@ -104,6 +104,8 @@ Public Class CategoryTests
         Assert.Equal("麵粉", fm.fgMat.Item(1, 2))
         EditCell(fm.fgMat, 1, 2, "高筋麵粉")
         Assert.Equal("高筋麵粉", Scalar("select MatName from MatList where RNo = 1"))
+        Assert.Equal("高筋麵粉", Scalar("select Code from xxCode where CodeType = 'BOMC'"))
+        Assert.Equal("麵粉袋|高筋麵粉", fm.fgBOMC.Item(1, 1) & "|" & fm.fgBOMC.Item(1, 5))
 
         EditCell(fm.fgMat, 1, 4, "abc")
         Assert.Equal("物料單價必需為數字", fm.lblMsg.Text)
