@@ -2,7 +2,7 @@ Public Class fmAP110
 
     Private Sub initForm()
 
-        On Error GoTo Error_Renamed
+        On Error GoTo Error_Handler
         Dim Index As Integer
         Dim loRS As FitsRS
         Dim lsID As String
@@ -113,7 +113,7 @@ Exit_Sub:
         DoEvents()
         Me.C1SizerLight1.Enabled = True
         Exit Sub
-Error_Renamed:
+Error_Handler:
         Call ErrorProc("initForm")
         GoTo Exit_Sub
         Resume Next
@@ -123,7 +123,7 @@ Error_Renamed:
     ''' Double-clicking the date opens the log file, or reports that it is missing.
     ''' </summary>
     Private Sub lblDate_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblDate.DoubleClick
-        On Error GoTo Error_Renamed
+        On Error GoTo Error_Handler
 
         Dim lsMsg As String = ""
         Dim lsPath As String = ""
@@ -138,7 +138,7 @@ Error_Renamed:
 Exit_Sub:
         On Error Resume Next
         Exit Sub
-Error_Renamed:
+Error_Handler:
         Call ErrorProc("lblDate_DoubleClick")
         GoTo Exit_Sub
         Resume Next
@@ -148,7 +148,7 @@ Error_Renamed:
     ''' Double-clicking the mode label opens the error file, or reports that it is missing.
     ''' </summary>
     Private Sub lblMode_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblMode.DoubleClick
-        On Error GoTo Error_Renamed
+        On Error GoTo Error_Handler
 
         Dim lsMsg As String = ""
         Dim lsPath As String = ""
@@ -163,7 +163,7 @@ Error_Renamed:
 Exit_Sub:
         On Error Resume Next
         Exit Sub
-Error_Renamed:
+Error_Handler:
         Call ErrorProc("lblMode_DoubleClick")
         GoTo Exit_Sub
         Resume Next
@@ -175,7 +175,7 @@ Error_Renamed:
     ''' source of the next sort number.
     ''' </summary>
     Private Sub CheckMatType()
-        On Error GoTo Error_Renamed
+        On Error GoTo Error_Handler
         Dim loRS As FitsRS
         Dim lsTemp As String = ""
         Dim lsCode As String = ""
@@ -224,7 +224,7 @@ Error_Renamed:
 Exit_Sub:
         On Error Resume Next
         Exit Sub
-Error_Renamed:
+Error_Handler:
         Call ErrorProc("CheckMatType")
         GoTo Exit_Sub
         Resume Next
@@ -236,7 +236,7 @@ Error_Renamed:
     ''' </summary>
     Private Sub writeFG(ByVal psType As String, ByVal psMessage As String)
 
-        On Error GoTo Error_Renamed
+        On Error GoTo Error_Handler
         Dim lsData As String
         
         If psType = "-" And psMessage = "-" Then
@@ -250,7 +250,7 @@ Error_Renamed:
 Exit_Sub:
         On Error Resume Next
         Exit Sub
-Error_Renamed:
+Error_Handler:
         Call ErrorProc("writeFG")
         GoTo Exit_Sub
         Resume Next
@@ -305,7 +305,7 @@ Error_Renamed:
     ''' The name is the label text plus that padded number, for example "...013".
     ''' </summary>
     Private Sub cmdAddMattype_Click(sender As Object, e As EventArgs) Handles cmdAddMattype.Click
-        On Error GoTo Error_Renamed
+        On Error GoTo Error_Handler
         Dim liNewSN As Integer
         Dim loCODE As xxCODE
         Dim lsTemp As String = ""
@@ -334,7 +334,7 @@ Error_Renamed:
 Exit_Sub:
         On Error Resume Next
         Exit Sub
-Error_Renamed:
+Error_Handler:
         Call ErrorProc("cmdAddMattype_Click")
         GoTo Exit_Sub
         Resume Next
@@ -345,7 +345,7 @@ Error_Renamed:
     ''' outside 1..Rows-1 leaves fgMat as it was.
     ''' </summary>
     Private Sub DispMatList()
-        On Error GoTo Error_Renamed
+        On Error GoTo Error_Handler
 
         Dim liRow As Integer
         Dim lsMsg As String = ""
@@ -369,7 +369,7 @@ Error_Renamed:
 Exit_Sub:
         On Error Resume Next
         Exit Sub
-Error_Renamed:
+Error_Handler:
         Call ErrorProc("DispMatList")
         GoTo Exit_Sub
         Resume Next
@@ -380,7 +380,7 @@ Error_Renamed:
     End Sub
 
     Private Sub TabPage_SelectedIndexChanging(sender As Object, e As C1.Win.C1Command.SelectedIndexChangingEventArgs) Handles TabPage.SelectedIndexChanging
-        On Error GoTo Error_Renamed
+        On Error GoTo Error_Handler
         Dim lsMsg As String = ""
         Dim lsPath As String = ""
 
@@ -402,14 +402,14 @@ Error_Renamed:
 Exit_Sub:
         On Error Resume Next
         Exit Sub
-Error_Renamed:
+Error_Handler:
         Call ErrorProc("TabPage_SelectedIndexChanging")
         GoTo Exit_Sub
         Resume Next
     End Sub
 
     Private Sub cmdDelMattype_Click(sender As Object, e As EventArgs) Handles cmdDelMattype.Click
-        On Error GoTo Error_Renamed
+        On Error GoTo Error_Handler
 
         Dim loRS As FitsRS
         Dim liRow As Integer
@@ -462,14 +462,14 @@ Error_Renamed:
 Exit_Sub:
         On Error Resume Next
         Exit Sub
-Error_Renamed:
+Error_Handler:
         Call ErrorProc("cmdDelMattype_Click")
         GoTo Exit_Sub
         Resume Next
     End Sub
 
     Private Sub fgList_BeforeEdit(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles fgList.BeforeEdit
-        On Error GoTo Error_Renamed
+        On Error GoTo Error_Handler
         Dim lsMsg As String = ""
         Dim lsPath As String = ""
 
@@ -480,7 +480,7 @@ Error_Renamed:
 Exit_Sub:
         On Error Resume Next
         Exit Sub
-Error_Renamed:
+Error_Handler:
         Call ErrorProc("fgList_BeforeEdit")
         GoTo Exit_Sub
         Resume Next
@@ -491,7 +491,7 @@ Error_Renamed:
     End Sub
 
     Private Sub fgList_ValidateEdit(sender As Object, e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles fgList.ValidateEdit
-        On Error GoTo Error_Renamed
+        On Error GoTo Error_Handler
 
         Dim liCol, liRow As Integer
         Dim lsValue As String
@@ -556,14 +556,14 @@ Error_Renamed:
 Exit_Sub:
         On Error Resume Next
         Exit Sub
-Error_Renamed:
+Error_Handler:
         Call ErrorProc("fgList_ValidateEdit")
         GoTo Exit_Sub
         Resume Next
     End Sub
 
     Private Sub cmdAddMatItem_Click(sender As Object, e As EventArgs) Handles cmdAddMatItem.Click
-        On Error GoTo Error_Renamed
+        On Error GoTo Error_Handler
         Dim loRS As FitsRS
         Dim liRow, liNewSN As Integer
         Dim loMAT As MATLIST
@@ -614,14 +614,14 @@ Error_Renamed:
 Exit_Sub:
         On Error Resume Next
         Exit Sub
-Error_Renamed:
+Error_Handler:
         Call ErrorProc("cmdAddMatItem_Click")
         GoTo Exit_Sub
         Resume Next
     End Sub
 
     Private Sub cmdDelMatItem_Click(sender As Object, e As EventArgs) Handles cmdDelMatItem.Click
-        On Error GoTo Error_Renamed
+        On Error GoTo Error_Handler
 
         Dim liRow, liCount, liIdx As Integer
         Dim lsID As String = ""
@@ -675,14 +675,14 @@ Exit_Sub:
         ' Runs on both the normal and the error path, so focus always returns to the grid.
         fgMat.Focus()
         Exit Sub
-Error_Renamed:
+Error_Handler:
         Call ErrorProc("cmdDelMatItem_Click")
         GoTo Exit_Sub
         Resume Next
     End Sub
 
     Private Sub fgMat_ValidateEdit(sender As Object, e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles fgMat.ValidateEdit
-        On Error GoTo Error_Renamed
+        On Error GoTo Error_Handler
 
         Dim liCol, liRow, liIdx As Integer
         Dim lsValue As String
@@ -766,7 +766,7 @@ Error_Renamed:
 Exit_Sub:
         On Error Resume Next
         Exit Sub
-Error_Renamed:
+Error_Handler:
         Call ErrorProc("fgMat_ValidateEdit")
         GoTo Exit_Sub
         Resume Next
@@ -777,7 +777,7 @@ Error_Renamed:
     ''' are not checked for duplicates.
     ''' </summary>
     Private Sub cmdSuppAdd_Click(sender As Object, e As EventArgs) Handles cmdSuppAdd.Click
-        On Error GoTo Error_Renamed
+        On Error GoTo Error_Handler
         Dim loCODE As xxCODE
         Dim lsTemp As String = ""
         Dim lsMsg As String = ""
@@ -797,14 +797,14 @@ Error_Renamed:
 Exit_Sub:
         On Error Resume Next
         Exit Sub
-Error_Renamed:
+Error_Handler:
         Call ErrorProc("cmdSuppAdd_Click")
         GoTo Exit_Sub
         Resume Next
     End Sub
 
     Private Sub cmdSuppDel_Click(sender As Object, e As EventArgs) Handles cmdSuppDel.Click
-        On Error GoTo Error_Renamed
+        On Error GoTo Error_Handler
 
         Dim liRow, liCount, liIdx As Integer
         Dim lsID As String = ""
@@ -855,14 +855,14 @@ Exit_Sub:
         On Error Resume Next
         fgSuppID.Focus()
         Exit Sub
-Error_Renamed:
+Error_Handler:
         Call ErrorProc("cmdSuppDel_Click")
         GoTo Exit_Sub
         Resume Next
     End Sub
 
     Private Sub fgSuppID_ValidateEdit(sender As Object, e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles fgSuppID.ValidateEdit
-        On Error GoTo Error_Renamed
+        On Error GoTo Error_Handler
 
         Dim liCol, liRow As Integer
         Dim lsValue As String
@@ -904,7 +904,7 @@ Error_Renamed:
 Exit_Sub:
         On Error Resume Next
         Exit Sub
-Error_Renamed:
+Error_Handler:
         Call ErrorProc("fgSuppID_ValidateEdit")
         GoTo Exit_Sub
         Resume Next
@@ -924,7 +924,7 @@ Error_Renamed:
     ''' anything is written.
     ''' </summary>
     Private Sub cmdBOMCadd_Click(sender As Object, e As EventArgs) Handles cmdBOMCadd.Click
-        On Error GoTo Error_Renamed
+        On Error GoTo Error_Handler
 
         Dim loRS, loRS2 As FitsRS
         Dim lsSQL, lsID As String
@@ -995,14 +995,14 @@ Error_Renamed:
 Exit_Sub:
         On Error Resume Next
         Exit Sub
-Error_Renamed:
+Error_Handler:
         Call ErrorProc("cmdBOMCadd_Click")
         GoTo Exit_Sub
         Resume Next
     End Sub
 
     Private Sub cmdBOMCdel_Click(sender As Object, e As EventArgs) Handles cmdBOMCdel.Click
-        On Error GoTo Error_Renamed
+        On Error GoTo Error_Handler
 
         Dim liRow, liCount, liIdx As Integer
         Dim lsID As String = ""
@@ -1051,14 +1051,14 @@ Exit_Sub:
         On Error Resume Next
         fgBOMC.Focus()
         Exit Sub
-Error_Renamed:
+Error_Handler:
         Call ErrorProc("cmdBOMCdel_Click")
         GoTo Exit_Sub
         Resume Next
     End Sub
 
     Private Sub fgBOMC_BeforeEdit(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles fgBOMC.BeforeEdit
-        On Error GoTo Error_Renamed
+        On Error GoTo Error_Handler
         Dim lsMsg As String = ""
         Dim lsPath As String = ""
 
@@ -1074,7 +1074,7 @@ Error_Renamed:
 Exit_Sub:
         On Error Resume Next
         Exit Sub
-Error_Renamed:
+Error_Handler:
         Call ErrorProc("fgBOMC_BeforeEdit")
         GoTo Exit_Sub
         Resume Next
@@ -1086,7 +1086,7 @@ Error_Renamed:
 
     Private Sub fgBOMC_ValidateEdit(sender As Object, e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles fgBOMC.ValidateEdit
 
-        On Error GoTo Error_Renamed
+        On Error GoTo Error_Handler
         Dim liCol, liRow As Integer
         Dim lsValue As String
         Dim lsMsg As String = ""
@@ -1129,7 +1129,7 @@ Error_Renamed:
 Exit_Sub:
         On Error Resume Next
         Exit Sub
-Error_Renamed:
+Error_Handler:
         Call ErrorProc("fgBOMC_ValidateEdit")
         GoTo Exit_Sub
         Resume Next
