@@ -126,7 +126,6 @@ Error_Handler:
         On Error GoTo Error_Handler
 
         Dim lsMsg As String = ""
-        Dim lsPath As String = ""
 
         If FileExists(gLOGFile) Then
             Call OpenTxtFile(gLOGFile)
@@ -151,7 +150,6 @@ Error_Handler:
         On Error GoTo Error_Handler
 
         Dim lsMsg As String = ""
-        Dim lsPath As String = ""
 
         If FileExists(gERRFile) Then
             Call OpenTxtFile(gERRFile)
@@ -177,8 +175,6 @@ Error_Handler:
     Private Sub CheckMatType()
         On Error GoTo Error_Handler
         Dim loRS As FitsRS
-        Dim lsTemp As String = ""
-        Dim lsCode As String = ""
         Dim liResult, liNewSN As Integer
         Dim lsDscp As String
         Dim loCODE As xxCODE
@@ -309,7 +305,6 @@ Error_Handler:
         Dim liNewSN As Integer
         Dim loCODE As xxCODE
         Dim lsTemp As String = ""
-        Dim lsMsg As String = ""
 
         lsTemp = _T("物料類別", "")
         liNewSN = 1
@@ -348,7 +343,6 @@ Error_Handler:
         On Error GoTo Error_Handler
 
         Dim liRow As Integer
-        Dim lsMsg As String = ""
         Dim lsMatType As String
         Dim lsTemp As String = ""
 
@@ -381,8 +375,6 @@ Error_Handler:
 
     Private Sub TabPage_SelectedIndexChanging(sender As Object, e As C1.Win.C1Command.SelectedIndexChangingEventArgs) Handles TabPage.SelectedIndexChanging
         On Error GoTo Error_Handler
-        Dim lsMsg As String = ""
-        Dim lsPath As String = ""
 
         ' Tab 1 (materials) can open only while a data row is selected in fgList. fgMat is
         ' reloaded from that category on every entry.
@@ -415,7 +407,6 @@ Error_Handler:
         Dim liRow As Integer
         Dim lsID As String
         Dim lsMsg As String = ""
-        Dim lsPath As String = ""
 
         liRow = fgList.Row
         If liRow < 1 Then
@@ -470,8 +461,6 @@ Error_Handler:
 
     Private Sub fgList_BeforeEdit(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles fgList.BeforeEdit
         On Error GoTo Error_Handler
-        Dim lsMsg As String = ""
-        Dim lsPath As String = ""
 
         If e.Col = 0 Then
 
@@ -496,14 +485,12 @@ Error_Handler:
         Dim liCol, liRow As Integer
         Dim lsValue As String
         Dim lsMsg As String = ""
-        Dim lsPath As String = ""
         Dim lsId, lsSQL As String
         Dim lsTemp As String
 
         lblMsg.Text = ""
         liRow = e.Row
         liCol = e.Col
-        liRow = e.Row
         ' EditText is the value being entered, while Item still holds the old value (lsTemp).
         lsValue = fgList.EditText
         lsTemp = fgList.Item(e.Row, e.Col)
@@ -569,7 +556,6 @@ Error_Handler:
         Dim loMAT As MATLIST
         Dim lsMatType As String
         Dim lsName As String
-        Dim lsMsg As String = ""
 
         liRow = fgList.Row
         ' fgList.Row is not checked here. The tab guard in TabPage_SelectedIndexChanging ensured
@@ -626,7 +612,6 @@ Error_Handler:
         Dim liRow, liCount, liIdx As Integer
         Dim lsID As String = ""
         Dim lsMsg As String = ""
-        Dim lsPath As String = ""
 
         If fgMat.Rows = 1 Then
             GoTo Exit_Sub
@@ -687,16 +672,13 @@ Error_Handler:
         Dim liCol, liRow, liIdx As Integer
         Dim lsValue As String
         Dim lsMsg As String = ""
-        Dim lsPath As String = ""
-        Dim lsId, lsSQL, lsTemp As String
+        Dim lsId, lsSQL As String
         Dim loRS As FitsRS
         Dim lsName As String
 
         liRow = e.Row
         liCol = e.Col
-        liRow = e.Row
         lsValue = fgMat.EditText
-        lsTemp = fgMat.Item(e.Row, e.Col)
         lsId = fgMat.Item(e.Row, 0)
 
         lsMsg = liCol & "," & liRow & "," & lsValue & "," & lsId
@@ -779,8 +761,6 @@ Error_Handler:
     Private Sub cmdSuppAdd_Click(sender As Object, e As EventArgs) Handles cmdSuppAdd.Click
         On Error GoTo Error_Handler
         Dim loCODE As xxCODE
-        Dim lsTemp As String = ""
-        Dim lsMsg As String = ""
 
         loCODE = New xxCODE
         loCODE.CodeType = "SuppID"
@@ -809,7 +789,6 @@ Error_Handler:
         Dim liRow, liCount, liIdx As Integer
         Dim lsID As String = ""
         Dim lsMsg As String = ""
-        Dim lsPath As String = ""
 
         ' Returns only when no row is current. Deletion then covers every selected row, walking
         ' bottom-up for the same reason as in cmdDelMatItem_Click.
@@ -867,13 +846,11 @@ Error_Handler:
         Dim liCol, liRow As Integer
         Dim lsValue As String
         Dim lsMsg As String = ""
-        Dim lsPath As String = ""
-        Dim lsId, lsSQL, lsTemp As String
+        Dim lsId, lsSQL As String
 
         liCol = e.Col
         liRow = e.Row
         lsValue = fgSuppID.EditText
-        lsTemp = fgSuppID.Item(e.Row, e.Col)
         lsId = fgSuppID.Item(e.Row, 0)
 
         lsMsg = liCol & "," & liRow & "," & lsValue & "," & lsId
@@ -1007,7 +984,6 @@ Error_Handler:
         Dim liRow, liCount, liIdx As Integer
         Dim lsID As String = ""
         Dim lsMsg As String = ""
-        Dim lsPath As String = ""
 
         If fgBOMC.Row < 1 Then
             GoTo Exit_Sub
@@ -1059,8 +1035,6 @@ Error_Handler:
 
     Private Sub fgBOMC_BeforeEdit(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles fgBOMC.BeforeEdit
         On Error GoTo Error_Handler
-        Dim lsMsg As String = ""
-        Dim lsPath As String = ""
 
         ' Only column 3, the conversion quantity, can be edited. To change the materials, delete
         ' the row and add it again.
@@ -1087,16 +1061,13 @@ Error_Handler:
     Private Sub fgBOMC_ValidateEdit(sender As Object, e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles fgBOMC.ValidateEdit
 
         On Error GoTo Error_Handler
-        Dim liCol, liRow As Integer
+        Dim liCol As Integer
         Dim lsValue As String
         Dim lsMsg As String = ""
-        Dim lsPath As String = ""
-        Dim lsId, lsSQL, lsTemp As String
+        Dim lsId, lsSQL As String
 
         liCol = e.Col
-        liRow = e.Row
         lsValue = fgBOMC.EditText
-        lsTemp = fgBOMC.Item(e.Row, e.Col)
         lsId = fgBOMC.Item(e.Row, 0)
 
         Select Case liCol
