@@ -93,13 +93,13 @@ Public Class fmAP110
         ' Starts at 1 to skip the header row. A unit stays blank when no MatList row has exactly
         ' that name.
         For Index = 1 To fgBOMC.Rows - 1
-            lsID = CStr(fgBOMC.Item(Index, 1))
+            lsID = fgBOMC.Item(Index, 1)
             vSQL = "Select * From MatList Where MatName = " & QuotStr(lsID, False)
             loRS = goFC.Execute(vSQL, 0)
             If loRS.EOF = False Then
                 fgBOMC.Item(Index, 2) = loRS.Value("MatUnit") & ""
             End If
-            lsID = CStr(fgBOMC.Item(Index, 5))
+            lsID = fgBOMC.Item(Index, 5)
             vSQL = "Select * From MatList Where MatName = " & QuotStr(lsID, False)
             loRS = goFC.Execute(vSQL, 0)
             If loRS.EOF = False Then
@@ -269,8 +269,7 @@ Error_Handler:
     ''' the user ID.
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-        Dim myDate As String = Format(Now, "HH:mm:ss")
-        lblMode.Text = myDate
+        lblMode.Text = Format(Now, "HH:mm:ss")
     End Sub
 
     Private Sub cmdViewLog_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -576,7 +575,7 @@ Error_Handler:
         loMAT = New MATLIST
         loMAT.MatName = lsName
         loMAT.MatNo = ""
-        loMAT.MatPrice = CDec("0")
+        loMAT.MatPrice = 0
         loMAT.Remark = ""
         loMAT.MatType = lsMatType
         loMAT.MatUnit = ""
@@ -925,14 +924,14 @@ Error_Handler:
         If frmSelect.PickRST(loRS, _T("物料編號|名稱|單位|備註", ""), _T("請選擇要作入庫轉換的採購物料", ""), False, 0) = False Then
             Exit Sub
         End If
-        lsNewCname = CStr(frmSelect.PickDscp)
+        lsNewCname = frmSelect.PickDscp
 
         ' A fresh recordset is opened so the second pick list starts from the first row.
         loRS = goFC.Execute(lsSQL, 0)
         If frmSelect.PickRST(loRS, _T("物料編號|名稱|單位|備註", ""), _T("請選擇要入庫時要轉換的盤點物料", ""), False, 0) = False Then
             Exit Sub
         End If
-        lsNewCno = CStr(frmSelect.PickDscp)
+        lsNewCno = frmSelect.PickDscp
 
         If frmANumKey.ShowInput2(lsREMARK, _T("請輸入轉換數量", ""), "") = False Then
             Exit Sub
@@ -956,13 +955,13 @@ Error_Handler:
 
         ' Units are found by MatName, so they fill only when the picked values match a material
         ' name exactly.
-        lsID = CStr(fgBOMC.Item(liRno, 1))
+        lsID = fgBOMC.Item(liRno, 1)
         vSQL = "Select * From MatList Where MatName = " & QuotStr(lsID, False)
         loRS2 = goFC.Execute(vSQL, 0)
         If loRS2.EOF = False Then
             fgBOMC.Item(liRno, 2) = loRS2.Value("MatUnit") & ""
         End If
-        lsID = CStr(fgBOMC.Item(liRno, 5))
+        lsID = fgBOMC.Item(liRno, 5)
         vSQL = "Select * From MatList Where MatName = " & QuotStr(lsID, False)
         loRS2 = goFC.Execute(vSQL, 0)
         If loRS2.EOF = False Then
