@@ -260,7 +260,7 @@ Error_Handler:
         End
     End Sub
 
-    Private Sub fmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub fmAP110_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
     End Sub
 
@@ -908,7 +908,7 @@ Error_Handler:
         Dim lsNewCno, lsNewCname As String
         Dim loCODE As xxCODE
         Dim lsREMARK As String = ""
-        Dim liRno As Integer
+        Dim liRow As Integer
 
         loCODE = New xxCODE
 
@@ -949,23 +949,23 @@ Error_Handler:
         ' Fills the same column layout as the load query in initForm. Both unit columns start
         ' blank and are filled just below.
         fgBOMC.AddItem(loCODE.RNo & vbTab & loCODE.Dscp & vbTab & vbTab & loCODE.Remark & vbTab & vbTab & loCODE.Code)
-        liRno = fgBOMC.Rows - 1
-        fgBOMC.Row = liRno
+        liRow = fgBOMC.Rows - 1
+        fgBOMC.Row = liRow
         fgBOMC.TopRow = fgBOMC.Rows - 1
 
         ' Units are found by MatName, so they fill only when the picked values match a material
         ' name exactly.
-        lsID = fgBOMC.Item(liRno, 1)
+        lsID = fgBOMC.Item(liRow, 1)
         vSQL = "Select * From MatList Where MatName = " & QuotStr(lsID, False)
         loRS2 = goFC.Execute(vSQL, 0)
         If loRS2.EOF = False Then
-            fgBOMC.Item(liRno, 2) = loRS2.Value("MatUnit") & ""
+            fgBOMC.Item(liRow, 2) = loRS2.Value("MatUnit") & ""
         End If
-        lsID = fgBOMC.Item(liRno, 5)
+        lsID = fgBOMC.Item(liRow, 5)
         vSQL = "Select * From MatList Where MatName = " & QuotStr(lsID, False)
         loRS2 = goFC.Execute(vSQL, 0)
         If loRS2.EOF = False Then
-            fgBOMC.Item(liRno, 4) = loRS2.Value("MatUnit") & ""
+            fgBOMC.Item(liRow, 4) = loRS2.Value("MatUnit") & ""
         End If
 
 Exit_Sub:
